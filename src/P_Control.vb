@@ -130,6 +130,7 @@ Public Class P_Control
             Next
         Catch ex As Exception
         End Try
+        Project.MakePicture.Clear()
 
         Project.OpenPicture = New Form_Picture : Project.OpenPicture.MdiParent = Project
         Try
@@ -523,6 +524,7 @@ Public Class P_Control
                 child.Close()
             Next
         End If
+        Project.MakePicture.Clear()
 
         ' The panel stays disabled until StartWork returns.
         Enabled = False
