@@ -139,7 +139,6 @@ Public Class P_Control
             ' lives.
             Project.OpenPicture.PictureBox1.Image = New Bitmap(TextBox2.Text)
             Application.DoEvents()
-            Project.OpenPicture.Show()
             If Project.OpenPicture.PictureBox1.Image Is Nothing Then
                 ' 16 is MsgBoxStyle.Critical.
                 MsgBox("Cannot load picture: " & TextBox2.Text, 16)
@@ -150,8 +149,10 @@ Public Class P_Control
             Return False
         End Try
 
-        ' The window is resized only after a picture has loaded.
+        ' The window is resized only after a picture has loaded, and before it shows: under Mono a
+        ' picture box shrunk after it shows is not painted.
         Project.OpenPicture.ResizeWindow()
+        Project.OpenPicture.Show()
         Return True
 
     End Function
