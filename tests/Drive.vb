@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Imports Wavelet_Pro
 
 ' Drives the program as a user does: opens a project as the start does, raises the events that
 ' the mouse and keyboard raise, and answers the modal windows from a timer of their own loop.
@@ -16,7 +17,7 @@ Module Drive
     End Function
 
     ' Writes a grey picture whose brightness at (x, y) is v(x, y)
-    Function MakePicture(ByVal file As String, ByVal w As Integer, ByVal h As Integer, ByVal v As Func(Of Integer, Integer, Integer)) As String
+    Function MakeBmp(ByVal file As String, ByVal w As Integer, ByVal h As Integer, ByVal v As Func(Of Integer, Integer, Integer)) As String
         Using bmp As New Bitmap(w, h)
             For x As Integer = 0 To w - 1
                 For y As Integer = 0 To h - 1
@@ -28,27 +29,60 @@ Module Drive
         Return file
     End Function
 
-    ' Opens the project as the start does, and gives back its control panel
-    Function Open(ByVal file As Wavelet_Pro.Class_File) As Wavelet_Pro.P_Control
-        Dim project As New Wavelet_Pro.P_Project
+    ' A task as Task_Add makes it with its defaults
+    Function NewTask(ByVal caption As String) As Class_File.TaskType
+        NewTask.Caption = caption
+        NewTask.BGQ = 100
+        NewTask.File = ""
+    End Function
+
+    ' Saves a project in dir with this picture, g(n), h(n) and tasks, and opens it as the start
+    ' does; gives back its control panel
+    Function Open(ByVal dir As String, ByVal picture As String, ByVal g() As Double, ByVal h() As Double, ByVal ParamArray tasks() As Class_File.TaskType) As P_Control
+        Dim file As New Class_File
+        file.FileName = Path.Combine(dir, "p.WPP")
+        file.NewFile()
+        file.PictureName = picture
+        file.g = g
+        file.h = h
+        file.Task.AddRange(tasks)
+        file.SaveFile()
+        file.LoadFile()
+        Dim project As New P_Project
         project.File = file
         project.Show()
         Return Panel(project)
     End Function
 
-    ' The control panel of a main window
-    Function Panel(ByVal project As Form) As Wavelet_Pro.P_Control
-        Return project.MdiChildren.OfType(Of Wavelet_Pro.P_Control).First
+    ' Presses "Do task(s)!" and gives back the result pictures
+    Function Run(ByVal panel As P_Control) As Form_Picture()
+        panel.Button20.PerformClick()
+        Return panel.Project.MakePicture.Cast(Of Form_Picture).ToArray
     End Function
 
-    ' Runs act on the first shown window whose class is named name
-    Sub Answer(ByVal name As String, ByVal act As Action(Of Form))
-        Dim tm As New Timer With {.Interval = 20}
+    ' The colour of a picture window's pixel
+    Function Pixel(ByVal pic As Form_Picture, ByVal x As Integer, ByVal y As Integer) As Color
+        Return CType(pic.PictureBox1.Image, Bitmap).GetPixel(x, y)
+    End Function
+
+    ' The control panel of a main window
+    Function Panel(ByVal project As Form) As P_Control
+        Return project.MdiChildren.OfType(Of P_Control).First
+    End Function
+
+    ' Runs act on the first shown window whose class is named name, once ready says it may. A
+    ' failing act closes the window, so that the test goes on to fail rather than wait.
+    Sub Answer(ByVal name As String, ByVal act As Action(Of Form), Optional ByVal ready As Func(Of Form, Boolean) = Nothing)
+        Dim tm As New Timer With {.Interval = 10}
         AddHandler tm.Tick, Sub()
                                 For Each fm As Form In Application.OpenForms
-                                    If fm.GetType.Name = name AndAlso fm.Visible Then
+                                    If fm.GetType.Name = name AndAlso fm.Visible AndAlso (ready Is Nothing OrElse ready(fm)) Then
                                         tm.Stop()
-                                        act(fm)
+                                        Try
+                                            act(fm)
+                                        Catch ex As Exception
+                                            fm.Close()
+                                        End Try
                                         Exit For
                                     End If
                                 Next
