@@ -99,12 +99,18 @@ Module Drive
                                  End Sub)
     End Sub
 
-    ' Types name into the file dialog dlg and presses its Open or Save button
+    ' Types name into the file dialog dlg and presses its Open or Save button. Mono's dialog makes
+    ' thumbnails of the folder's pictures on a thread that deadlocks with an Open pressed while it
+    ' works, so the dialog is given time first.
     Sub AnswerFile(ByVal dlg As FileDialog, ByVal name As String)
+        Dim ticks As Integer = 0
         Answer("DialogForm", Sub(fm)
                                  Field(dlg, "fileNameComboBox").Text = name
                                  Field(dlg, "openSaveButton").PerformClick()
-                             End Sub)
+                             End Sub, Function(fm)
+                                          ticks += 1
+                                          Return ticks > 30
+                                      End Function)
     End Sub
 
     ' Raises an event of a control the way the mouse or keyboard does, e.g. "OnLostFocus"
