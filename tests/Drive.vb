@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports Wavelet_Pro
 
 ' Drives the program as a user does: opens a project as the start does, raises the events that
 ' the mouse and keyboard raise, and answers the modal windows from a timer of their own loop.

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Wavelet_Pro
 
 ' The g(n) and h(n) tabs: their buttons, and Load and Save of a TXT file
 Public Class Lists_Test

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Wavelet_Pro
 
 ' The picture: Load, a file that is no picture, and a right-click that saves a picture window
 Public Class Picture_Test

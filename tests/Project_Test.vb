@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Wavelet_Pro
 
 ' The Project tab: the project name, Save Project and Save As ...
 Public Class Project_Test

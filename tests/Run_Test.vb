@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Wavelet_Pro
 
 ' "Do task(s)!": P_Working's one-direction and two-direction tasks, data output and Cancel
 Public Class Run_Test

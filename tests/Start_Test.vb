@@ -1,5 +1,4 @@
 Imports System.IO
-Imports Wavelet_Pro
 
 ' The start: a project file named on the command line, or a new project, in the main window
 Public Class Start_Test

@@ -1,4 +1,3 @@
-Imports Wavelet_Pro
 
 ' The Function tab's task list: Add and Modify through Task_Add, Move Up, Move Down, Remove, Clear
 Public Class Tasks_Test
