@@ -86,8 +86,8 @@ Public Class P_Control
             If ListBox1.Items.Count Then
                 ReDim .g(ListBox1.Items.Count - 1)
                 For i = 0 To ListBox1.Items.Count - 1
-                    ' List entries are Doubles after a file load but text after Add or a move. Val
-                    ' turns either into a Double, and text with no leading number becomes 0.
+                    ' List entries are Doubles after a file load but text after Add. Val turns
+                    ' either into a Double, and text with no leading number becomes 0.
                     .g(i) = Val(ListBox1.Items(i))
                 Next
             End If
@@ -120,6 +120,8 @@ Public Class P_Control
         Try
             ' The Try covers the case where no picture window is open yet.
             Project.OpenPicture.Close()
+            ' Frees the old picture and the lock on its file.
+            Project.OpenPicture.PictureBox1.Image.Dispose()
             Project.OpenPicture = Nothing
         Catch ex As Exception
         End Try
@@ -204,6 +206,7 @@ Public Class P_Control
                 End If
             End With
         Catch ex As Exception
+            MsgBox("Error in file loading.", MsgBoxStyle.Critical)
         Finally
             FileClose(done)
         End Try
@@ -221,14 +224,15 @@ Public Class P_Control
                 If .ShowDialog <> DialogResult.Cancel Then
                     ' Output mode creates or truncates the file before any value is written.
                     FileOpen(done, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
-                    Dim tmp As String
+                    Dim tmp As Object
                     For Each tmp In ListBox1.Items
-                        PrintLine(done, Val(tmp))
+                        PrintLine(done, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
                     Next
                     MsgBox("File saved.")
                 End If
             End With
         Catch ex As Exception
+            MsgBox("Error in file saving.", MsgBoxStyle.Critical)
         Finally
             FileClose(done)
         End Try
@@ -238,9 +242,8 @@ Public Class P_Control
 
         Try
             Dim I As Integer = ListBox1.SelectedIndex
-            ' The item is read back as String, so a moved Double entry becomes text. Val in
-            ' SaveSetting accepts both.
-            Dim T As String = ListBox1.Items(I)
+            ' The item is moved as it is, Double or text. Val in SaveSetting accepts both.
+            Dim T As Object = ListBox1.Items(I)
             ListBox1.Items.RemoveAt(I)
             ' At index 0 the item is put back in place. With no selection, Items(-1) throws and
             ' the catch leaves the list unchanged.
@@ -257,7 +260,7 @@ Public Class P_Control
             ' With an empty list, -1 equals Count - 1, so this also exits when nothing can be
             ' selected.
             If I = ListBox1.Items.Count - 1 Then Exit Sub
-            Dim T As String = ListBox1.Items(I)
+            Dim T As Object = ListBox1.Items(I)
             ListBox1.Items.RemoveAt(I)
             ListBox1.Items.Insert(I + 1, T)
             ListBox1.SelectedIndex = I + 1
@@ -281,7 +284,7 @@ Public Class P_Control
     Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
 
         ' Val turns any text into a number, so empty or non-numeric input is added as 0.
-        TextBox3.Text = Val(TextBox3.Text)
+        TextBox3.Text = Val(TextBox3.Text).ToString(Globalization.CultureInfo.InvariantCulture)
         If TextBox3.Text <> "" Then
             Dim index As Integer = 0
             Try
@@ -313,7 +316,7 @@ Public Class P_Control
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
 
         Try
-            TextBox3.Text = ListBox1.Items(ListBox1.SelectedIndex)
+            TextBox3.Text = Val(ListBox1.Items(ListBox1.SelectedIndex)).ToString(Globalization.CultureInfo.InvariantCulture)
         Catch ex As Exception
         End Try
 
@@ -323,7 +326,7 @@ Public Class P_Control
 
         Try
             Dim I As Integer = ListBox2.SelectedIndex
-            Dim T As String = ListBox2.Items(I)
+            Dim T As Object = ListBox2.Items(I)
             ListBox2.Items.RemoveAt(I)
             ListBox2.Items.Insert(IIf(I - 1 < 0, 0, I - 1), T)
             ListBox2.SelectedIndex = IIf(I - 1 < 0, 0, I - 1)
@@ -336,7 +339,7 @@ Public Class P_Control
         Try
             Dim I As Integer = ListBox2.SelectedIndex
             If I = ListBox2.Items.Count - 1 Then Exit Sub
-            Dim T As String = ListBox2.Items(I)
+            Dim T As Object = ListBox2.Items(I)
             ListBox2.Items.RemoveAt(I)
             ListBox2.Items.Insert(I + 1, T)
             ListBox2.SelectedIndex = I + 1
@@ -359,7 +362,7 @@ Public Class P_Control
     End Sub
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
 
-        TextBox6.Text = Val(TextBox6.Text)
+        TextBox6.Text = Val(TextBox6.Text).ToString(Globalization.CultureInfo.InvariantCulture)
         If TextBox6.Text <> "" Then
             Dim index As Integer = 0
             Try
@@ -401,6 +404,7 @@ Public Class P_Control
                 End If
             End With
         Catch ex As Exception
+            MsgBox("Error in file loading.", MsgBoxStyle.Critical)
         Finally
             FileClose(done)
         End Try
@@ -416,14 +420,15 @@ Public Class P_Control
                 .FileName = ""
                 If .ShowDialog <> DialogResult.Cancel Then
                     FileOpen(done, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
-                    Dim tmp As String
+                    Dim tmp As Object
                     For Each tmp In ListBox2.Items
-                        PrintLine(done, Val(tmp))
+                        PrintLine(done, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
                     Next
                     MsgBox("File saved.")
                 End If
             End With
         Catch ex As Exception
+            MsgBox("Error in file saving.", MsgBoxStyle.Critical)
         Finally
             FileClose(done)
         End Try

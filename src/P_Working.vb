@@ -60,6 +60,12 @@ Public Class P_Working
         End If
         ' Lets the form paint before the long scan.
         System.Windows.Forms.Application.DoEvents()
+        ' With no picture loaded there is nothing to scan or filter.
+        If Project.OpenPicture Is Nothing OrElse Project.OpenPicture.PictureBox1.Image Is Nothing Then
+            MsgBox("No picture loaded.", MsgBoxStyle.Critical, Nothing)
+            Me.Close()
+            Exit Sub
+        End If
         If Project.Pre_Scan Then
             ' cc is indexed (x, y), one brightness value per pixel.
             ReDim Project.OpenPicture.cc(Project.OpenPicture.PictureBox1.Image.Width - 1, Project.OpenPicture.PictureBox1.Image.Height - 1)
@@ -239,10 +245,10 @@ Public Class P_Working
                     CheckLimit(tt, pic.cc, MinAns)
 
                     Dim Rate As Single
-                    ' With tt.Line, values are stretched by Rate = 255 / (MaxAns - MinAns), using
-                    ' 1 for a zero range. Example: MinAns -20 and MaxAns 80 give Rate 2.55, and a
-                    ' value of 80 with BGQ 100 gives 204 + 20 = 224. Without tt.Line, values are
-                    ' used as they are.
+                    ' With tt.Line, values are stretched from MinAns..MaxAns to 0..255 by Rate = 255
+                    ' / (MaxAns - MinAns), using 1 for a zero range. Example: MinAns -20 and MaxAns
+                    ' 80 give Rate 2.55, and a value of 80 with BGQ 100 gives 2.55 * 100 = 255.
+                    ' Without tt.Line, values are used as they are.
                     If tt.Line Then
                         Rate = CSng(255 / IIf((MaxAns - MinAns) = 0, 1, (MaxAns - MinAns)))
                     Else
@@ -253,7 +259,7 @@ Public Class P_Working
                     Dim c As Double
                     For j = 0 To UBound(pic.cc, 1)
                         For k = 0 To UBound(pic.cc, 2)
-                            c = (Rate * pic.cc(j, k) - MinAns) * tt.BGQ / 100
+                            c = Rate * (pic.cc(j, k) - MinAns) * tt.BGQ / 100
                             ' With tt.BW the value is thresholded to 0 or 255 and written back
                             ' into cc. The next task reads this cc, so it filters the thresholded
                             ' values.
@@ -375,7 +381,7 @@ Public Class P_Working
                     Dim c As Double
                     For j = 0 To UBound(Hori.cc, 1)
                         For k = 0 To UBound(Hori.cc, 2)
-                            c = (Rate * (Hori.cc(j, k)) - MinAns) * tt.BGQ / 100
+                            c = Rate * (Hori.cc(j, k) - MinAns) * tt.BGQ / 100
                             If tt.BW Then
                                 If c >= tt.BWValue Then
                                     c = 255
@@ -463,7 +469,7 @@ Public Class P_Working
                     Dim pct1 As New Bitmap(UBound(Vert.cc, 1) + 1, UBound(Vert.cc, 2) + 1)
                     For j = 0 To UBound(Vert.cc, 1)
                         For k = 0 To UBound(Vert.cc, 2)
-                            c = (Rate * (Vert.cc(j, k)) - MinAns) * tt.BGQ / 100
+                            c = Rate * (Vert.cc(j, k) - MinAns) * tt.BGQ / 100
                             If tt.BW Then
                                 If c >= tt.BWValue Then
                                     c = 255
@@ -523,7 +529,7 @@ Public Class P_Working
                     Dim pct2 As New Bitmap(UBound(Hori.cc, 1) + 1, UBound(Hori.cc, 2) + 1)
                     For j = 0 To UBound(Af.cc, 1)
                         For k = 0 To UBound(Af.cc, 2)
-                            c = (Rate * (Af.cc(j, k)) - MinAns) * tt.BGQ / 100
+                            c = Rate * (Af.cc(j, k) - MinAns) * tt.BGQ / 100
                             If tt.BW Then
                                 If c >= tt.BWValue Then
                                     c = 255
@@ -551,19 +557,19 @@ Public Class P_Working
                     P.Maximum = TempPicture.PictureBox1.Image.Width * 2
                     Label1.Text = tt.Caption & " 4/6: Af (arctan)"
                     t = 0
-                    ' The angle comes from the two module values. Hori 0 gives π/2; otherwise it
-                    ' is Atan(Vert/Hori), replaced by π minus that when Hori is negative. Results
-                    ' lie between -π/2 and 3π/2. Example: Hori 1, Vert 1 gives π/4; Hori -1, Vert
-                    ' 1 gives 5π/4.
+                    ' The angle comes from the two module values. Hori 0 gives π/2, or -π/2 for a
+                    ' negative Vert; otherwise it is Atan(Vert/Hori), moved on by π when Hori is
+                    ' negative. Results lie between -π/2 and 3π/2. Example: Hori 1, Vert 1 gives
+                    ' π/4; Hori -1, Vert 1 gives 3π/4.
                     ReDim Final.cc(UBound(Af.cc, 1), UBound(Af.cc, 2))
                     For j = 0 To UBound(Final.cc, 1)
                         For k = 0 To UBound(Final.cc, 2)
                             If Hori.cc(j, k) = 0 Then
-                                Final.cc(j, k) = Math.PI / 2
+                                Final.cc(j, k) = IIf(Vert.cc(j, k) < 0, -Math.PI / 2, Math.PI / 2)
                             Else
                                 Final.cc(j, k) = Math.Atan(Vert.cc(j, k) / Hori.cc(j, k))
                             End If
-                            If Hori.cc(j, k) < 0 Then Final.cc(j, k) = Math.PI - Final.cc(j, k)
+                            If Hori.cc(j, k) < 0 Then Final.cc(j, k) = Math.PI + Final.cc(j, k)
                         Next
                         t += 1
                         P.Value = t

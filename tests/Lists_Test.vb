@@ -54,6 +54,34 @@ Public Class Lists_Test
         panel.Project.Close()
     End Sub
 
+    ' With a decimal comma in the locale, fractions keep their value when added, copied back,
+    ' moved and saved.
+    <Theory, InlineData("g"), InlineData("h")> Public Sub CommaLocaleKeepsFractions(ByVal list As String)
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim dir As String = NewFolder()
+            Dim panel As P_Control = Open(dir, "", {0.25}, {0.25})
+            Dim c() As Object = Tab(panel, list)
+            Dim box As ListBox = c(0)
+            box.SelectedIndex = 0
+            c(1).Text = "0.5" : c(2).PerformClick()
+            box.SelectedIndex = 0
+            If list = "g" Then c(3).PerformClick() : box.SelectedIndex = 0
+            c(5).PerformClick()
+            panel.SaveSetting()
+            Assert.Equal({0.5, 0.25}, If(list = "g", panel.Project.File.g, panel.Project.File.h))
+
+            AnswerFile(panel.SaveFileDialog2, Path.Combine(dir, "out.txt"))
+            AnswerMsg()
+            c(9).PerformClick()
+            Assert.Equal({0.5, 0.25}, File.ReadAllLines(Path.Combine(dir, "out.txt")).Select(Function(l) Val(l)))
+            panel.Project.Close()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     <Theory, InlineData("g"), InlineData("h")> Public Sub LoadAndSaveText(ByVal list As String)
         Dim dir As String = NewFolder()
         Dim panel As P_Control = Open(dir, "", Nothing, Nothing)

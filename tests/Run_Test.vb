@@ -41,6 +41,16 @@ Public Class Run_Test
         panel.Project.Close()
     End Sub
 
+    <Fact> Public Sub LineStretchesFromTheMinimum()
+        ' differences 15, 15 and -30 at the wrapped edge, stretched from -30..15 to 0..255
+        Dim t As Class_File.TaskType = NewTask("l") : t.HV = True : t.Line = True
+        Dim panel As P_Control = OpenRun(3, 2, Function(x, y) 30 * x, Nothing, {-0.5, 0.5}, t)
+        Dim pics() As Form_Picture = Run(panel)
+        Assert.Equal(Grey(255), Pixel(pics(0), 0, 1))
+        Assert.Equal(Grey(0), Pixel(pics(0), 2, 1))
+        panel.Project.Close()
+    End Sub
+
     <Fact> Public Sub NoCoefficients()
         Dim t As Class_File.TaskType = NewTask("t") : t.GH = True
         Dim panel As P_Control = OpenRun(3, 2, Function(x, y) 0, Nothing, {1}, t)
@@ -49,6 +59,16 @@ Public Class Run_Test
         Assert.Equal("Cannot apply the g(n) or h(n).", Msg)
         Assert.True(panel.Enabled)
         Assert.Empty(panel.Project.MdiChildren.OfType(Of P_Working))
+        panel.Project.Close()
+    End Sub
+
+    <Fact> Public Sub NoPicture()
+        Dim panel As P_Control = Open(NewFolder(), "", Nothing, {1}, NewTask("t"))
+        panel.TabControl1.SelectedTab = panel.TabPage4
+        AnswerMsg()
+        Assert.Empty(Run(panel))
+        Assert.Equal("No picture loaded.", Msg)
+        Assert.True(panel.Enabled)
         panel.Project.Close()
     End Sub
 
@@ -67,6 +87,12 @@ Public Class Run_Test
         Dim pics() As Form_Picture = Run(panel)
         Assert.Equal({"s Horizontal h(n)", "s Vertical h(n)", "s Wf", "s Af (arctan)", "s Final: Edge Pick-up"}, pics.Select(Function(p) p.Text))
         Assert.True(Lit(pics(4)) > 0)
+        ' Hori -125..125 stretched to 0..255 puts 0 at mid grey.
+        Assert.Equal(Grey(127), Pixel(pics(0), 0, 0))
+        ' The angle lies in the quadrant of the two module values: Hori 0 and Vert -125 give
+        ' -pi/2, Hori and Vert -125 give 5pi/4, whose shade is clamped to 255.
+        Assert.Equal(Grey(64), Pixel(pics(3), 3, 5))
+        Assert.Equal(Grey(255), Pixel(pics(3), 5, 5))
 
         ' No edge chain is as long as 100 pixels, so TV 100 drops them all.
         t.TV = 100
