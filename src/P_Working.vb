@@ -293,24 +293,24 @@ Public Class P_Working
                     ' The two-direction path has six steps: horizontal and vertical filtering,
                     ' modulus Wf, angle, chain pre-scan and edge pick-up. The forms stay hidden
                     ' until ShowPic.
-                    Dim Hori, Vert, Af, Final, Edge As New Form_Picture
+                    Dim Hori, Vert, Wf, Af, Edge As New Form_Picture
 
                     Hori.MdiParent = Project
                     Vert.MdiParent = Project
+                    Wf.MdiParent = Project
                     Af.MdiParent = Project
-                    Final.MdiParent = Project
                     Edge.MdiParent = Project
 
                     Hori.Visible = False
                     Vert.Visible = False
+                    Wf.Visible = False
                     Af.Visible = False
-                    Final.Visible = False
                     Edge.Visible = False
 
                     Hori.Text = tt.Caption & " Horizontal " & IIf(tt.GH, "g(n)", "h(n)")
                     Vert.Text = tt.Caption & " Vertical " & IIf(tt.GH, "g(n)", "h(n)")
-                    Af.Text = tt.Caption & " Wf"
-                    Final.Text = tt.Caption & " Af (arctan)"
+                    Wf.Text = tt.Caption & " Wf"
+                    Af.Text = tt.Caption & " Af (arctan)"
                     Edge.Text = tt.Caption & " Final: Edge Pick-up"
 
                     ' Height rows filtered, Height rows copied and Width columns coloured.
@@ -497,14 +497,14 @@ Public Class P_Working
                     P.Maximum = TempPicture.PictureBox1.Image.Width * 2
                     Label1.Text = tt.Caption & " 3/6: Wf"
                     t = 0
-                    ReDim Af.cc(UBound(Hori.cc, 1), UBound(Hori.cc, 2))
+                    ReDim Wf.cc(UBound(Hori.cc, 1), UBound(Hori.cc, 2))
                     MaxAns = Math.Sqrt(Hori.cc(0, 0) ^ 2 + Vert.cc(0, 0) ^ 2)
                     MinAns = MaxAns
-                    For j = 0 To UBound(Af.cc, 1)
-                        For k = 0 To UBound(Af.cc, 2)
-                            Af.cc(j, k) = Math.Sqrt(Hori.cc(j, k) ^ 2 + Vert.cc(j, k) ^ 2)
-                            If Af.cc(j, k) > MaxAns Then MaxAns = Af.cc(j, k)
-                            If Af.cc(j, k) < MinAns Then MinAns = Af.cc(j, k)
+                    For j = 0 To UBound(Wf.cc, 1)
+                        For k = 0 To UBound(Wf.cc, 2)
+                            Wf.cc(j, k) = Math.Sqrt(Hori.cc(j, k) ^ 2 + Vert.cc(j, k) ^ 2)
+                            If Wf.cc(j, k) > MaxAns Then MaxAns = Wf.cc(j, k)
+                            If Wf.cc(j, k) < MinAns Then MinAns = Wf.cc(j, k)
                         Next
                         t += 1
                         P.Value = t
@@ -517,7 +517,7 @@ Public Class P_Working
                     Next
 
                     ' No CheckLimit here: Wf is a square root and never negative.
-                    SaveData(tt, Af.cc, "Wf")
+                    SaveData(tt, Wf.cc, "Wf")
 
                     If tt.Line Then
                         Rate = CSng(255 / IIf((MaxAns - MinAns) = 0, 1, (MaxAns - MinAns)))
@@ -527,18 +527,18 @@ Public Class P_Working
                     End If
 
                     Dim pct2 As New Bitmap(UBound(Hori.cc, 1) + 1, UBound(Hori.cc, 2) + 1)
-                    For j = 0 To UBound(Af.cc, 1)
-                        For k = 0 To UBound(Af.cc, 2)
-                            c = Rate * (Af.cc(j, k) - MinAns) * tt.BGQ / 100
+                    For j = 0 To UBound(Wf.cc, 1)
+                        For k = 0 To UBound(Wf.cc, 2)
+                            c = Rate * (Wf.cc(j, k) - MinAns) * tt.BGQ / 100
                             If tt.BW Then
                                 If c >= tt.BWValue Then
                                     c = 255
                                 Else
                                     c = 0
                                 End If
-                                ' With tt.BW, Af.cc becomes 0 or 255, so step 5 starts chains only
+                                ' With tt.BW, Wf.cc becomes 0 or 255, so step 5 starts chains only
                                 ' where it is 255.
-                                Af.cc(j, k) = c
+                                Wf.cc(j, k) = c
                             End If
                             pct2.SetPixel(j, k, HSBToRGB(tt, c))
                         Next
@@ -551,8 +551,8 @@ Public Class P_Working
                         End If
                         System.Windows.Forms.Application.DoEvents()
                     Next
-                    Af.PictureBox1.Image = pct2
-                    Project.MakePicture.Add(Af)
+                    Wf.PictureBox1.Image = pct2
+                    Project.MakePicture.Add(Wf)
 
                     P.Maximum = TempPicture.PictureBox1.Image.Width * 2
                     Label1.Text = tt.Caption & " 4/6: Af (arctan)"
@@ -561,15 +561,15 @@ Public Class P_Working
                     ' negative Vert; otherwise it is Atan(Vert/Hori), moved on by π when Hori is
                     ' negative. Results lie between -π/2 and 3π/2. Example: Hori 1, Vert 1 gives
                     ' π/4; Hori -1, Vert 1 gives 3π/4.
-                    ReDim Final.cc(UBound(Af.cc, 1), UBound(Af.cc, 2))
-                    For j = 0 To UBound(Final.cc, 1)
-                        For k = 0 To UBound(Final.cc, 2)
+                    ReDim Af.cc(UBound(Wf.cc, 1), UBound(Wf.cc, 2))
+                    For j = 0 To UBound(Af.cc, 1)
+                        For k = 0 To UBound(Af.cc, 2)
                             If Hori.cc(j, k) = 0 Then
-                                Final.cc(j, k) = IIf(Vert.cc(j, k) < 0, -Math.PI / 2, Math.PI / 2)
+                                Af.cc(j, k) = IIf(Vert.cc(j, k) < 0, -Math.PI / 2, Math.PI / 2)
                             Else
-                                Final.cc(j, k) = Math.Atan(Vert.cc(j, k) / Hori.cc(j, k))
+                                Af.cc(j, k) = Math.Atan(Vert.cc(j, k) / Hori.cc(j, k))
                             End If
-                            If Hori.cc(j, k) < 0 Then Final.cc(j, k) = Math.PI + Final.cc(j, k)
+                            If Hori.cc(j, k) < 0 Then Af.cc(j, k) = Math.PI + Af.cc(j, k)
                         Next
                         t += 1
                         P.Value = t
@@ -581,11 +581,11 @@ Public Class P_Working
                         System.Windows.Forms.Application.DoEvents()
                     Next
 
-                    ' Saves the angle in radians before Final.cc is overwritten with direction
+                    ' Saves the angle in radians before Af.cc is overwritten with direction
                     ' codes 0 to 7.
-                    SaveData(tt, Final.cc, "Af (arctan)")
+                    SaveData(tt, Af.cc, "Af (arctan)")
 
-                    Dim pct3 As New Bitmap(UBound(Final.cc, 1) + 1, UBound(Final.cc, 2) + 1)
+                    Dim pct3 As New Bitmap(UBound(Af.cc, 1) + 1, UBound(Af.cc, 2) + 1)
                     Dim v8, v7, v6, v5, v4, v3, v1, vx As Double
 
                     ' Sector limits are π/4 wide and centred on multiples of π/4, with v4 = 9π/8
@@ -601,21 +601,21 @@ Public Class P_Working
                     v4 = 2 * Math.PI - v8
                     Dim AV As Double
 
-                    For j = 0 To UBound(Final.cc, 1)
-                        For k = 0 To UBound(Final.cc, 2)
-                            ' AV keeps the angle because each If below overwrites Final.cc.
-                            ' Testing Final.cc instead would let a code just written, such as 0,
+                    For j = 0 To UBound(Af.cc, 1)
+                        For k = 0 To UBound(Af.cc, 2)
+                            ' AV keeps the angle because each If below overwrites Af.cc.
+                            ' Testing Af.cc instead would let a code just written, such as 0,
                             ' match a later range.
-                            AV = Final.cc(j, k)
-                            If AV > v3 Then Final.cc(j, k) = 6
-                            If AV <= v3 And AV > v4 Then Final.cc(j, k) = 7
-                            If AV <= v4 And AV > v8 Then Final.cc(j, k) = 0
-                            If AV <= v8 And AV > v7 Then Final.cc(j, k) = 1
-                            If AV <= v7 And AV >= v6 Then Final.cc(j, k) = 2
-                            If AV < v6 And AV >= v5 Then Final.cc(j, k) = 3
-                            If AV < v5 And AV >= vx Then Final.cc(j, k) = 4
-                            If AV < vx And AV >= v1 Then Final.cc(j, k) = 5
-                            If AV < v1 Then Final.cc(j, k) = 6
+                            AV = Af.cc(j, k)
+                            If AV > v3 Then Af.cc(j, k) = 6
+                            If AV <= v3 And AV > v4 Then Af.cc(j, k) = 7
+                            If AV <= v4 And AV > v8 Then Af.cc(j, k) = 0
+                            If AV <= v8 And AV > v7 Then Af.cc(j, k) = 1
+                            If AV <= v7 And AV >= v6 Then Af.cc(j, k) = 2
+                            If AV < v6 And AV >= v5 Then Af.cc(j, k) = 3
+                            If AV < v5 And AV >= vx Then Af.cc(j, k) = 4
+                            If AV < vx And AV >= v1 Then Af.cc(j, k) = 5
+                            If AV < v1 Then Af.cc(j, k) = 6
                             ' The colour comes from the angle, not the code: (AV + π) * 255 / 2π.
                             ' AV 0 gives 127.5. Angles above π give more than 255 and are clamped
                             ' to 255 in HSBToRGB.
@@ -630,8 +630,8 @@ Public Class P_Working
                         End If
                         System.Windows.Forms.Application.DoEvents()
                     Next
-                    Final.PictureBox1.Image = pct3
-                    Project.MakePicture.Add(Final)
+                    Af.PictureBox1.Image = pct3
+                    Project.MakePicture.Add(Af)
 
                     P.Maximum = TempPicture.PictureBox1.Image.Width
                     Label1.Text = tt.Caption & " 5/6: Pre-scan for edge picking-up"
@@ -642,7 +642,7 @@ Public Class P_Working
                     Dim ao((TempPicture.PictureBox1.Image.Width - 1), (TempPicture.PictureBox1.Image.Height - 1)) As aotype
                     For j = 0 To TempPicture.PictureBox1.Image.Width - 1
                         For k = 0 To TempPicture.PictureBox1.Image.Height - 1
-                            If Af.cc(j, k) <> 0 Then
+                            If Wf.cc(j, k) <> 0 Then
                                 If ao(j, k).Checked = False Then
                                     ao(j, k).Checked = True
                                     ao(j, k).Head = True
@@ -657,7 +657,7 @@ Public Class P_Working
                                         ' Codes from the quantised angle: 0 left, 1 up-left, 2 up,
                                         ' 3 up-right, 4 right, 5 down-right, 6 down, 7 down-left.
                                         ' y grows downward, as in the bitmap.
-                                        Select Case Final.cc(temp_i, temp_j)
+                                        Select Case Af.cc(temp_i, temp_j)
                                             Case 0
                                                 temp_i -= 1
                                             Case 1
@@ -683,7 +683,7 @@ Public Class P_Working
                                         ' A step off the picture ends the walk. The current pixel
                                         ' keeps Foot True and stays the chain's end.
                                         If Not (temp_j < 0 Or temp_i < 0) And Not (temp_i >= TempPicture.PictureBox1.Image.Width) And Not (temp_j >= TempPicture.PictureBox1.Image.Height) Then
-                                            ' A free neighbour is appended even when its Af is 0.
+                                            ' A free neighbour is appended even when its Wf is 0.
                                             ' It is marked visited, given the same head and
                                             ' becomes the new foot, and the walk continues from
                                             ' it.
@@ -747,7 +747,7 @@ Public Class P_Working
                     MinVal = 256
                     MaxVal = -1
                     ' Zero by default; only picked edge pixels get a value.
-                    ReDim Edge.cc(UBound(Final.cc, 1), UBound(Final.cc, 2))
+                    ReDim Edge.cc(UBound(Af.cc, 1), UBound(Af.cc, 2))
                     Dim i As Integer
                     For i = 0 To TempPicture.PictureBox1.Image.Width - 1
                         For j = 0 To TempPicture.PictureBox1.Image.Height - 1
@@ -776,7 +776,7 @@ Public Class P_Working
                                         If Length.Count >= tt.TV Then
                                             Select Case Length.Count
                                                 Case 1
-                                                    Edge.cc(i, j) = Af.cc(i, j)
+                                                    Edge.cc(i, j) = Wf.cc(i, j)
                                                     If Edge.cc(i, j) > MaxVal Then MaxVal = Edge.cc(i, j)
                                                     If Edge.cc(i, j) < MinVal Then MinVal = Edge.cc(i, j)
                                                 Case 2
@@ -786,15 +786,15 @@ Public Class P_Working
                                                     Dim m2x As Integer = CInt(Length(1).x)
                                                     Dim m1y As Integer = CInt(Length(0).y)
                                                     Dim m2y As Integer = CInt(Length(1).y)
-                                                    ' In a two-pixel chain the larger Af is kept; on a
+                                                    ' In a two-pixel chain the larger Wf is kept; on a
                                                     ' tie both are kept.
-                                                    If Af.cc(m1x, m1y) >= Af.cc(m2x, m2y) Then
-                                                        Edge.cc(m1x, m1y) = Af.cc(m1x, m1y)
+                                                    If Wf.cc(m1x, m1y) >= Wf.cc(m2x, m2y) Then
+                                                        Edge.cc(m1x, m1y) = Wf.cc(m1x, m1y)
                                                         If Edge.cc(m1x, m1y) > MaxVal Then MaxVal = Edge.cc(m1x, m1y)
                                                         If Edge.cc(m1x, m1y) < MinVal Then MinVal = Edge.cc(m1x, m1y)
                                                     End If
-                                                    If Af.cc(m1x, m1y) <= Af.cc(m2x, m2y) Then
-                                                        Edge.cc(m2x, m2y) = Af.cc(m2x, m2y)
+                                                    If Wf.cc(m1x, m1y) <= Wf.cc(m2x, m2y) Then
+                                                        Edge.cc(m2x, m2y) = Wf.cc(m2x, m2y)
                                                         If Edge.cc(m2x, m2y) > MaxVal Then MaxVal = Edge.cc(m2x, m2y)
                                                         If Edge.cc(m2x, m2y) < MinVal Then MinVal = Edge.cc(m2x, m2y)
                                                     End If
@@ -811,37 +811,37 @@ Public Class P_Working
                                                     For iy = 0 To Length.Count - 2
                                                         l = CType(Length.Item(iy), xy)
                                                         n = CType(Length.Item(iy + 1), xy)
-                                                        If Af.cc(l.x, l.y) > Af.cc(n.x, n.y) Then
+                                                        If Wf.cc(l.x, l.y) > Wf.cc(n.x, n.y) Then
                                                             If swt Then
-                                                                Edge.cc(l.x, l.y) = Af.cc(l.x, l.y)
+                                                                Edge.cc(l.x, l.y) = Wf.cc(l.x, l.y)
                                                                 If Edge.cc(l.x, l.y) > MaxVal Then MaxVal = Edge.cc(l.x, l.y)
                                                                 If Edge.cc(l.x, l.y) < MinVal Then MinVal = Edge.cc(l.x, l.y)
                                                                 swt = False
                                                             End If
                                                         End If
-                                                        If Af.cc(l.x, l.y) < Af.cc(n.x, n.y) Then
+                                                        If Wf.cc(l.x, l.y) < Wf.cc(n.x, n.y) Then
                                                             swt = True
                                                         End If
                                                     Next
 
                                                     ' The backward pass copies a pixel's Edge value onto
                                                     ' an equal predecessor, so a flat top takes the mark
-                                                    ' of its last pixel. Example: for Af 1, 3, 3, 2 the
+                                                    ' of its last pixel. Example: for Wf 1, 3, 3, 2 the
                                                     ' forward pass marks the third entry and this pass
                                                     ' copies 3 onto the second.
                                                     For iy = Length.Count - 2 To 0 Step -1
                                                         l = CType(Length.Item(iy), xy)
                                                         n = CType(Length.Item(iy + 1), xy)
-                                                        If Af.cc(l.x, l.y) = Af.cc(n.x, n.y) Then
+                                                        If Wf.cc(l.x, l.y) = Wf.cc(n.x, n.y) Then
                                                             Edge.cc(l.x, l.y) = Edge.cc(n.x, n.y)
                                                         End If
                                                     Next
-                                                    If Af.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) < Af.cc(CInt(Length.Item(Length.Count - 2).x), CInt(Length.Item(Length.Count - 2).y)) Then
-                                                        Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) = Af.cc(CInt(Length(Length.Count - 1).x), CInt(Length(Length.Count - 1).y))
+                                                    If Wf.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) < Wf.cc(CInt(Length.Item(Length.Count - 2).x), CInt(Length.Item(Length.Count - 2).y)) Then
+                                                        Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) = Wf.cc(CInt(Length(Length.Count - 1).x), CInt(Length(Length.Count - 1).y))
                                                         If Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) > MaxVal Then MaxVal = Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y))
                                                         If Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) < MinVal Then MinVal = Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y))
                                                     End If
-                                                    If Af.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) = Af.cc(CInt(Length.Item(Length.Count - 2).x), CInt(Length.Item(Length.Count - 2).y)) Then
+                                                    If Wf.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) = Wf.cc(CInt(Length.Item(Length.Count - 2).x), CInt(Length.Item(Length.Count - 2).y)) Then
                                                         Edge.cc(CInt(Length.Item(Length.Count - 1).x), CInt(Length.Item(Length.Count - 1).y)) = Edge.cc(CInt(Length.Item(Length.Count - 2).x), CInt(Length.Item(Length.Count - 2).y))
                                                     End If
                                             End Select
