@@ -142,12 +142,11 @@ Public Class P_Control
             Project.OpenPicture.PictureBox1.Image = New Bitmap(TextBox2.Text)
             Application.DoEvents()
             If Project.OpenPicture.PictureBox1.Image Is Nothing Then
-                ' 16 is MsgBoxStyle.Critical.
-                MsgBox("Cannot load picture: " & TextBox2.Text, 16)
+                MsgBox("Cannot load picture: " & TextBox2.Text, MsgBoxStyle.Critical)
                 Return False
             End If
         Catch ex As Exception
-            MsgBox("Cannot load picture: " & TextBox2.Text, 16)
+            MsgBox("Cannot load picture: " & TextBox2.Text, MsgBoxStyle.Critical)
             Return False
         End Try
 
