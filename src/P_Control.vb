@@ -184,7 +184,7 @@ Public Class P_Control
 
     Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
 
-        Dim done As Integer = FreeFile()
+        Dim FileHandle As Integer = FreeFile()
 
         Try
             With OpenFileDialog2
@@ -194,9 +194,9 @@ Public Class P_Control
                     ' empty or partly filled.
                     ListBox1.Items.Clear()
                     Dim tmp As String
-                    FileOpen(done, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
-                    While Not EOF(done)
-                        tmp = LineInput(done)
+                    FileOpen(FileHandle, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
+                    While Not EOF(FileHandle)
+                        tmp = LineInput(FileHandle)
                         ' Each line is parsed with Val, so a blank or non-numeric line adds a 0
                         ' entry.
                         ListBox1.Items.Add(Val(tmp))
@@ -207,7 +207,7 @@ Public Class P_Control
         Catch ex As Exception
             MsgBox("Error in file loading.", MsgBoxStyle.Critical)
         Finally
-            FileClose(done)
+            FileClose(FileHandle)
         End Try
 
     End Sub
@@ -215,17 +215,17 @@ Public Class P_Control
 
         ' With no entries, no dialog is shown and no file is written.
         If ListBox1.Items.Count = 0 Then Return
-        Dim done As Integer = FreeFile()
+        Dim FileHandle As Integer = FreeFile()
 
         Try
             With SaveFileDialog2
                 .FileName = ""
                 If .ShowDialog <> DialogResult.Cancel Then
                     ' Output mode creates or truncates the file before any value is written.
-                    FileOpen(done, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
+                    FileOpen(FileHandle, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
                     Dim tmp As Object
                     For Each tmp In ListBox1.Items
-                        PrintLine(done, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
+                        PrintLine(FileHandle, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
                     Next
                     MsgBox("File saved.")
                 End If
@@ -233,7 +233,7 @@ Public Class P_Control
         Catch ex As Exception
             MsgBox("Error in file saving.", MsgBoxStyle.Critical)
         Finally
-            FileClose(done)
+            FileClose(FileHandle)
         End Try
 
     End Sub
@@ -386,7 +386,7 @@ Public Class P_Control
     End Sub
     Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
 
-        Dim done As Integer = FreeFile()
+        Dim FileHandle As Integer = FreeFile()
 
         Try
             With OpenFileDialog2
@@ -394,9 +394,9 @@ Public Class P_Control
                 If .ShowDialog <> DialogResult.Cancel Then
                     ListBox2.Items.Clear()
                     Dim tmp As String
-                    FileOpen(done, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
-                    While Not EOF(done)
-                        tmp = LineInput(done)
+                    FileOpen(FileHandle, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
+                    While Not EOF(FileHandle)
+                        tmp = LineInput(FileHandle)
                         ListBox2.Items.Add(Val(tmp))
                     End While
                     MsgBox("File loaded.")
@@ -405,23 +405,23 @@ Public Class P_Control
         Catch ex As Exception
             MsgBox("Error in file loading.", MsgBoxStyle.Critical)
         Finally
-            FileClose(done)
+            FileClose(FileHandle)
         End Try
 
     End Sub
     Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
 
         If ListBox2.Items.Count = 0 Then Return
-        Dim done As Integer = FreeFile()
+        Dim FileHandle As Integer = FreeFile()
 
         Try
             With SaveFileDialog2
                 .FileName = ""
                 If .ShowDialog <> DialogResult.Cancel Then
-                    FileOpen(done, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
+                    FileOpen(FileHandle, .FileName, OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
                     Dim tmp As Object
                     For Each tmp In ListBox2.Items
-                        PrintLine(done, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
+                        PrintLine(FileHandle, Val(tmp).ToString(Globalization.CultureInfo.InvariantCulture))
                     Next
                     MsgBox("File saved.")
                 End If
@@ -429,7 +429,7 @@ Public Class P_Control
         Catch ex As Exception
             MsgBox("Error in file saving.", MsgBoxStyle.Critical)
         Finally
-            FileClose(done)
+            FileClose(FileHandle)
         End Try
 
     End Sub
