@@ -193,13 +193,11 @@ Public Class P_Control
                     ' The list is cleared before the file is opened, so a failed read leaves it
                     ' empty or partly filled.
                     ListBox1.Items.Clear()
-                    Dim tmp As String
                     FileOpen(FileHandle, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
                     While Not EOF(FileHandle)
-                        tmp = LineInput(FileHandle)
                         ' Each line is parsed with Val, so a blank or non-numeric line adds a 0
                         ' entry.
-                        ListBox1.Items.Add(Val(tmp))
+                        ListBox1.Items.Add(Val(LineInput(FileHandle)))
                     End While
                     MsgBox("File loaded.")
                 End If
@@ -393,11 +391,9 @@ Public Class P_Control
                 .FileName = ""
                 If .ShowDialog <> DialogResult.Cancel Then
                     ListBox2.Items.Clear()
-                    Dim tmp As String
                     FileOpen(FileHandle, .FileName, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
                     While Not EOF(FileHandle)
-                        tmp = LineInput(FileHandle)
-                        ListBox2.Items.Add(Val(tmp))
+                        ListBox2.Items.Add(Val(LineInput(FileHandle)))
                     End While
                     MsgBox("File loaded.")
                 End If

@@ -83,7 +83,7 @@ Public Class P_Working
                 For j = 0 To Project.OpenPicture.PictureBox1.Image.Height - 1
                     ' GetBrightness runs from 0 to 1, so stored values run from 0 to 255; 0.5
                     ' gives 127.5.
-                    Project.OpenPicture.cc(i, j) = (FSE_myBitmapCurr.GetPixel(i, j)).GetBrightness * 255
+                    Project.OpenPicture.cc(i, j) = FSE_myBitmapCurr.GetPixel(i, j).GetBrightness * 255
                 Next
             Next
             ' Cleared only after a full scan. A cancelled scan leaves it set, so the next run
@@ -104,8 +104,7 @@ Public Class P_Working
                 Me.Text = "Working, please wait... " & Format(TaskLeft, "") & " task" & IIf(TaskLeft < 2, "", "s") & " left."
                 System.Windows.Forms.Application.DoEvents()
                 If EndTask Then Exit For
-                ' Count - TaskLeft equals TaskNo, since TaskLeft drops by one after each task.
-                Dim tt As Class_File.TaskType = CType(Project.File.Task.Item(Project.File.Task.Count - TaskLeft), Class_File.TaskType)
+                Dim tt As Class_File.TaskType = Project.File.Task(TaskNo)
                 Label1.Text = tt.Caption
                 t = 0
                 Dim g() As Double
@@ -344,7 +343,7 @@ Public Class P_Working
                         System.Windows.Forms.Application.DoEvents()
                     Next
 
-                    ReDim Hori.cc(CInt(TempPicture.PictureBox1.Image.Width - 1), TempPicture.PictureBox1.Image.Height - 1)
+                    ReDim Hori.cc(TempPicture.PictureBox1.Image.Width - 1, TempPicture.PictureBox1.Image.Height - 1)
                     MinAns = cc_temp(0, 0)
                     ' The seed follows the same Bound rule as the values it is compared with.
                     If Math.Abs(cc_temp(0, 0)) < Bound Then MinAns = 0
@@ -1035,7 +1034,7 @@ Public Class P_Working
                 b = 0
             End If
         End If
-        Return Drawing.Color.FromArgb(255, CInt(r), CInt(g), CInt(b))
+        Return Drawing.Color.FromArgb(255, r, g, b)
     End Function
 
     Private Sub P_Working_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
