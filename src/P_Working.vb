@@ -763,11 +763,11 @@ Public Class P_Working
                                     temp.y = temp_j
                                     Length.Add(temp)
                                     If Not ao(temp_i, temp_j).Foot Then
-                                        ' Temp_ca keeps the old x, because temp_i is replaced
+                                        ' old_i keeps the old x, because temp_i is replaced
                                         ' before Next_j of the same node is read.
-                                        Dim Temp_ca As Integer = temp_i
+                                        Dim old_i As Integer = temp_i
                                         temp_i = ao(temp_i, temp_j).Next_i
-                                        temp_j = ao(Temp_ca, temp_j).Next_j
+                                        temp_j = ao(old_i, temp_j).Next_j
                                     Else
                                         ' Chains with fewer than tt.TV pixels write nothing, so
                                         ' their pixels stay 0 in Edge.cc. With tt.TV of 0 or 1
