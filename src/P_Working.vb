@@ -19,7 +19,7 @@ Public Class P_Working
     ''' and Foot mark the chain's ends. Head_i/Head_j hold the head's position. Next_i/Next_j hold
     ''' the following pixel and are valid only while Foot is False.
     ''' </summary>
-    Public Structure aotype
+    Public Structure ChainNode
         Dim Head_i As Integer
         Dim Head_j As Integer
         Dim Foot As Boolean
@@ -638,16 +638,16 @@ Public Class P_Working
                     P.Value = 0
                     ' One node per pixel, indexed (x, y). All fields start False or 0, so an
                     ' unvisited pixel has Checked False and head (0, 0).
-                    Dim ao((TempPicture.PictureBox1.Image.Width - 1), (TempPicture.PictureBox1.Image.Height - 1)) As aotype
+                    Dim Nodes((TempPicture.PictureBox1.Image.Width - 1), (TempPicture.PictureBox1.Image.Height - 1)) As ChainNode
                     For j = 0 To TempPicture.PictureBox1.Image.Width - 1
                         For k = 0 To TempPicture.PictureBox1.Image.Height - 1
                             If Wf.cc(j, k) <> 0 Then
-                                If ao(j, k).Checked = False Then
-                                    ao(j, k).Checked = True
-                                    ao(j, k).Head = True
-                                    ao(j, k).Foot = True
-                                    ao(j, k).Head_i = j
-                                    ao(j, k).Head_j = k
+                                If Nodes(j, k).Checked = False Then
+                                    Nodes(j, k).Checked = True
+                                    Nodes(j, k).Head = True
+                                    Nodes(j, k).Foot = True
+                                    Nodes(j, k).Head_i = j
+                                    Nodes(j, k).Head_j = k
                                     Dim temp_i As Integer = j
                                     Dim temp_j As Integer = k
                                     Do
@@ -686,14 +686,14 @@ Public Class P_Working
                                             ' It is marked visited, given the same head and
                                             ' becomes the new foot, and the walk continues from
                                             ' it.
-                                            If ao(temp_i, temp_j).Checked = False Then
-                                                ao(x, y).Next_i = temp_i
-                                                ao(x, y).Next_j = temp_j
-                                                ao(x, y).Foot = False
-                                                ao(temp_i, temp_j).Head_i = ao(x, y).Head_i
-                                                ao(temp_i, temp_j).Head_j = ao(x, y).Head_j
-                                                ao(temp_i, temp_j).Checked = True
-                                                ao(temp_i, temp_j).Foot = True
+                                            If Nodes(temp_i, temp_j).Checked = False Then
+                                                Nodes(x, y).Next_i = temp_i
+                                                Nodes(x, y).Next_j = temp_j
+                                                Nodes(x, y).Foot = False
+                                                Nodes(temp_i, temp_j).Head_i = Nodes(x, y).Head_i
+                                                Nodes(temp_i, temp_j).Head_j = Nodes(x, y).Head_j
+                                                Nodes(temp_i, temp_j).Checked = True
+                                                Nodes(temp_i, temp_j).Foot = True
                                                 Continue Do
                                             Else
                                                 ' A visited neighbour is joined only when both of
@@ -704,13 +704,13 @@ Public Class P_Working
                                                 ' links only reach newly marked pixels, so no chain
                                                 ' loops back on itself and the tracing in step 6
                                                 ' ends.
-                                                If (ao(temp_i, temp_j).Head_i <> ao(x, y).Head_i) And (ao(temp_i, temp_j).Head_j <> ao(x, y).Head_j) Then
+                                                If (Nodes(temp_i, temp_j).Head_i <> Nodes(x, y).Head_i) And (Nodes(temp_i, temp_j).Head_j <> Nodes(x, y).Head_j) Then
                                                     ' The joined pixel stops being a head, so step 6
                                                     ' traces its chain only as the tail of this one.
-                                                    ao(temp_i, temp_j).Head = False
-                                                    ao(x, y).Foot = False
-                                                    ao(x, y).Next_i = temp_i
-                                                    ao(x, y).Next_j = temp_j
+                                                    Nodes(temp_i, temp_j).Head = False
+                                                    Nodes(x, y).Foot = False
+                                                    Nodes(x, y).Next_i = temp_i
+                                                    Nodes(x, y).Next_j = temp_j
                                                     Exit Do
                                                 End If
                                             End If
@@ -752,7 +752,7 @@ Public Class P_Working
                         For j = 0 To TempPicture.PictureBox1.Image.Height - 1
                             ' Step 6 starts only from heads. It follows Next links until a foot
                             ' and records every pixel of the chain in Length.
-                            If ao(i, j).Head Then
+                            If Nodes(i, j).Head Then
                                 Dim Length As New System.Collections.ArrayList
                                 Dim temp_i As Integer = i
                                 Dim temp_j As Integer = j
@@ -762,12 +762,12 @@ Public Class P_Working
                                     temp.x = temp_i
                                     temp.y = temp_j
                                     Length.Add(temp)
-                                    If Not ao(temp_i, temp_j).Foot Then
+                                    If Not Nodes(temp_i, temp_j).Foot Then
                                         ' old_i keeps the old x, because temp_i is replaced
                                         ' before Next_j of the same node is read.
                                         Dim old_i As Integer = temp_i
-                                        temp_i = ao(temp_i, temp_j).Next_i
-                                        temp_j = ao(old_i, temp_j).Next_j
+                                        temp_i = Nodes(temp_i, temp_j).Next_i
+                                        temp_j = Nodes(old_i, temp_j).Next_j
                                     Else
                                         ' Chains with fewer than tt.TV pixels write nothing, so
                                         ' their pixels stay 0 in Edge.cc. With tt.TV of 0 or 1
