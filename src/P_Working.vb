@@ -71,7 +71,7 @@ Public Class P_Working
             ReDim Project.OpenPicture.cc(Project.OpenPicture.PictureBox1.Image.Width - 1, Project.OpenPicture.PictureBox1.Image.Height - 1)
             P.Maximum = Project.OpenPicture.PictureBox1.Image.Width
             ' GetPixel needs a Bitmap, so the displayed Image is copied into one.
-            Dim FSE_myBitmapCurr As New Bitmap(Project.OpenPicture.PictureBox1.Image)
+            Dim ScanBitmap As New Bitmap(Project.OpenPicture.PictureBox1.Image)
             Dim i, j As Integer
             For i = 0 To Project.OpenPicture.PictureBox1.Image.Width - 1
                 P.Value = i
@@ -83,7 +83,7 @@ Public Class P_Working
                 For j = 0 To Project.OpenPicture.PictureBox1.Image.Height - 1
                     ' GetBrightness runs from 0 to 1, so stored values run from 0 to 255; 0.5
                     ' gives 127.5.
-                    Project.OpenPicture.cc(i, j) = FSE_myBitmapCurr.GetPixel(i, j).GetBrightness * 255
+                    Project.OpenPicture.cc(i, j) = ScanBitmap.GetPixel(i, j).GetBrightness * 255
                 Next
             Next
             ' Cleared only after a full scan. A cancelled scan leaves it set, so the next run
