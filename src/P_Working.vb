@@ -319,9 +319,7 @@ Public Class P_Working
                     ' Values with magnitude below Bound = sqrt(2 * log10(Width)) are set to 0.
                     ' Example: a width of 512 gives sqrt(5.42), about 2.33.
                     Dim Bound As Double = Math.Sqrt(2 * Math.Log10(TempPicture.PictureBox1.Image.Width))
-                    ' Declared without a type, so its elements are Object; CDbl turns them back
-                    ' into Double when they are copied.
-                    Dim cc_temp((TempPicture.PictureBox1.Image.Height - 1), (TempPicture.PictureBox1.Image.Width - 1))
+                    Dim cc_temp((TempPicture.PictureBox1.Image.Height - 1), (TempPicture.PictureBox1.Image.Width - 1)) As Double
 
                     For j = 0 To TempPicture.PictureBox1.Image.Height - 1
                         For k = 0 To TempPicture.PictureBox1.Image.Width - 1
@@ -350,7 +348,7 @@ Public Class P_Working
                     MaxAns = MinAns
                     For j = 0 To TempPicture.PictureBox1.Image.Height - 1
                         For k = 0 To TempPicture.PictureBox1.Image.Width - 1
-                            Hori.cc(k, j) = CDbl(cc_temp(j, k))
+                            Hori.cc(k, j) = cc_temp(j, k)
                             If Math.Abs(Hori.cc(k, j)) < Bound Then Hori.cc(k, j) = 0
                             If Hori.cc(k, j) > MaxAns Then MaxAns = Hori.cc(k, j)
                             If Hori.cc(k, j) < MinAns Then MinAns = Hori.cc(k, j)
@@ -410,7 +408,7 @@ Public Class P_Working
                     t = 0
                     ' The vertical threshold uses the height.
                     Bound = Math.Sqrt(2 * Math.Log10(TempPicture.PictureBox1.Image.Height))
-                    Dim cc_temp1((TempPicture.PictureBox1.Image.Height - 1), (TempPicture.PictureBox1.Image.Width - 1))
+                    Dim cc_temp1((TempPicture.PictureBox1.Image.Height - 1), (TempPicture.PictureBox1.Image.Width - 1)) As Double
 
                     ' Runs column by column so progress advances per column, matching the Maximum
                     ' of Width * 3.
@@ -440,7 +438,7 @@ Public Class P_Working
                     MaxAns = MinAns
                     For j = 0 To TempPicture.PictureBox1.Image.Width - 1
                         For k = 0 To TempPicture.PictureBox1.Image.Height - 1
-                            Vert.cc(j, k) = CDbl(cc_temp1(k, j))
+                            Vert.cc(j, k) = cc_temp1(k, j)
                             If Math.Abs(Vert.cc(j, k)) < Bound Then Vert.cc(j, k) = 0
                             If Vert.cc(j, k) > MaxAns Then MaxAns = Vert.cc(j, k)
                             If Vert.cc(j, k) < MinAns Then MinAns = Vert.cc(j, k)
